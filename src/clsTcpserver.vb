@@ -81,7 +81,7 @@ Public Class clsTcpserver
         Using objStream As Stream = File.OpenRead(directoryLan & "\" & xsalvato), xhash As MD5 = MD5.Create()
             xmd5 = BitConverter.ToString(xhash.ComputeHash(objStream)).Replace("-", "")
         End Using
-        Dim xesito As String = If(xricevuti = xlung AndAlso String.Equals(xmd5, aLine(POS_MD5).Trim, StringComparison.OrdinalIgnoreCase), "OK", "KO")
+        Dim xesito As String = If(xricevuti = xlung AndAlso String.Equals(xmd5, aLine(POS_MD5), StringComparison.OrdinalIgnoreCase), "OK", "KO")
 
         Try
             Dim xrisposta() As Byte = Encoding.UTF8.GetBytes(xesito & vbLf)
