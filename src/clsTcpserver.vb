@@ -13,13 +13,12 @@ Imports System.Threading
 Public Class clsTcpserver
     Private frm As frmMain
     Private xlistener As TcpListener
-    Private xthread As Thread
 
     Public Sub New(ByVal pfrm As frmMain)
         frm = pfrm
         xlistener = New TcpListener(IPAddress.Any, UDP_SERVER_PORT)
         xlistener.Start()
-        xthread = New Thread(AddressOf ascolta)
+        Dim xthread As New Thread(AddressOf ascolta)
         xthread.IsBackground = True
         xthread.Start()
     End Sub
