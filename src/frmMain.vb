@@ -74,7 +74,8 @@ Public Class frmMain
             objWriter.WriteLine(myname)
             objWriter.Close()
             objStream.Close()
-        Catch
+        Catch exSave As Exception
+            MsgBox("Error While Saving Settings : " & exSave.Message)
             ' objWriter or objStream may still be Nothing if File.Open failed, so each close is
             ' tried on its own and its errors are dropped.
             Try
@@ -123,7 +124,8 @@ Public Class frmMain
                 Next
                 objWriter.Close()
                 objStream.Close()
-            Catch
+            Catch exSave As Exception
+                MsgBox("Error While Saving Networks : " & exSave.Message)
                 Try
                     objWriter.Close()
                 Catch ex As Exception
@@ -341,12 +343,16 @@ Public Class frmMain
                                     mfgMain.Rows.Add(xcomputer.Name, "")
 
                             End Select
+                            xcomputer.Dispose()
                         Next
+                        contenitore.Dispose()
                 End Select
+                xdomain.Dispose()
             Next
         Catch ex As Exception
             MsgBox("Error While Reading Directories : " & ex.Message.ToString)
         Finally
+            xroot.Dispose()
             xroot = Nothing
         End Try
     End Sub
