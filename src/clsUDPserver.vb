@@ -8,7 +8,7 @@ Imports System.Threading
 ''' its loop on UDP_MESSAGE_ASKOUT.
 ''' </summary>
 Public Class clsUDPserver
-    ' Where this listener is reached from this machine: send2 and close send ASKOUT here.
+    ' Where this listener is reached from this machine: send2 sends ASKOUT here.
     Public xaddr As IPAddress = IPAddress.Loopback
     Public xporta As Integer = UDP_SERVER_PORT
     Private xsocket As UdpClient
@@ -41,11 +41,8 @@ Public Class clsUDPserver
     End Sub
 
     Public Sub close()
-        Dim senddata() As Byte = Encoding.UTF8.GetBytes(UDP_MESSAGE_ASKOUT)
-        Dim xclient As New UdpClient
-        xclient.Send(senddata, senddata.Length, New IPEndPoint(xaddr, xporta))
-        xclient.Close()
-        ' The loop closes the socket on its way out, so the port is free once it has ended.
+        ' frmMain.send2 has sent ASKOUT; the loop closes the socket on its way out, so the port is
+        ' free once it has ended.
         xthread.Join()
     End Sub
 End Class

@@ -364,6 +364,7 @@ Public Class frmMain
         tcpServer = New clsTcpserver(Me)
     End Sub
     Private Sub stopserver()
+        send2()
         udpServer.close()
         tcpServer.close()
     End Sub
