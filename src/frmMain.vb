@@ -14,8 +14,6 @@ Public Class frmMain
     ''' </summary>
     Public Delegate Sub SetNewFileCallback(ByRef control As Control, ByVal pfile() As String)
     Public Delegate Sub SetProgressCallback(ByRef control As Control, ByVal pfile As String, ByVal totbytes As Long, ByVal rxbytes As Long)
-    Public Const UDP_SERVER_PORT As Integer = 12777
-    Public Const UDP_MESSAGE_ASK As String = "it.cyvofen.appload.ASK"
     Dim displayProcess As System.Diagnostics.Process
 
 
@@ -149,7 +147,7 @@ Public Class frmMain
         RichTextBox1.LoadFile("help.rtf", RichTextBoxStreamType.RichText)
 
         'INIZIALIZZAZIONE PER LA PRIMA VOLTA
-        xdirsettings = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\AppLoadWin"
+        xdirsettings = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\" & NOMEDIR
         If My.Computer.FileSystem.DirectoryExists(xdirsettings) = False Then
             My.Computer.FileSystem.CreateDirectory(xdirsettings)
         End If
@@ -395,7 +393,7 @@ Public Class frmMain
         Dim recl As Integer
 
         ' GetBytes replaces the 1500-byte buffer, so only the message bytes are sent.
-        senddata = System.Text.Encoding.UTF8.GetBytes(UDP_MESSAGE_ASK & "OUT")
+        senddata = System.Text.Encoding.UTF8.GetBytes(UDP_MESSAGE_ASKOUT)
 
         Dim InboundData As UdpClient
         InboundData = New UdpClient
