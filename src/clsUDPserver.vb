@@ -8,7 +8,7 @@ Imports System.Threading
 ''' its loop on UDP_MESSAGE_ASKOUT.
 ''' </summary>
 Public Class clsUDPserver
-    ' Where this listener is reached from this machine: send2 sends ASKOUT here.
+    ' Where this listener is reached from this machine: sendAskOut sends ASKOUT here.
     Public xaddr As IPAddress = IPAddress.Loopback
     Public xporta As Integer = UDP_SERVER_PORT
     Private xsocket As UdpClient
@@ -41,7 +41,7 @@ Public Class clsUDPserver
     End Sub
 
     Public Sub close()
-        ' frmMain.send2 has sent ASKOUT; the loop closes the socket on its way out, so the port is
+        ' frmMain.sendAskOut has sent ASKOUT; the loop closes the socket on its way out, so the port is
         ' free once it has ended.
         xthread.Join()
     End Sub

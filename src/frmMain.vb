@@ -362,47 +362,42 @@ Public Class frmMain
         tcpServer = New clsTcpserver(Me)
     End Sub
     Private Sub stopserver()
-        send2()
+        sendAskOut()
         udpServer.close()
         tcpServer.close()
     End Sub
 
     Private Sub send1()
         Dim senddata(1499) As Byte
-        Dim recl As Integer
 
-        Dim InboundData As UdpClient
-        InboundData = New UdpClient
+        Dim xclient As UdpClient
+        xclient = New UdpClient
         Try
             Dim ip As IPAddress
             ip = IPAddress.Parse("192.168.1.196")
-            InboundData.Connect(ip, UDP_SERVER_PORT)
-            recl = InboundData.Send(senddata, senddata.Length)
+            xclient.Connect(ip, UDP_SERVER_PORT)
+            xclient.Send(senddata, senddata.Length)
         Catch ex As Exception
             Console.WriteLine(ex.Message)
         End Try
 
         Try
-            InboundData.Close()
+            xclient.Close()
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub send2()
-        Dim senddata(1499) As Byte
-        Dim recl As Integer
+    Private Sub sendAskOut()
+        Dim senddata() As Byte = System.Text.Encoding.UTF8.GetBytes(UDP_MESSAGE_ASKOUT)
 
-        ' GetBytes replaces the 1500-byte buffer, so only the message bytes are sent.
-        senddata = System.Text.Encoding.UTF8.GetBytes(UDP_MESSAGE_ASKOUT)
-
-        Dim InboundData As UdpClient
-        InboundData = New UdpClient
+        Dim xclient As UdpClient
+        xclient = New UdpClient
 
 
-        InboundData.Connect(udpServer.xaddr, udpServer.xporta)
-        recl = InboundData.Send(senddata, senddata.Length)
+        xclient.Connect(udpServer.xaddr, udpServer.xporta)
+        xclient.Send(senddata, senddata.Length)
 
-        InboundData.Close()
+        xclient.Close()
 
     End Sub
 
