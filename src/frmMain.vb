@@ -193,7 +193,7 @@ Public Class frmMain
             ' throws on aLine(1) and ends loading there, but rows already added stay in the grid.
             While objReader.Peek() <> -1
                 strLine = objReader.ReadLine
-                aLine = strLine.Split("" & Chr(9))
+                aLine = strLine.Split(Chr(9))
 
                 mfgMain.Rows.Add(aLine(0), aLine(1))
             End While
@@ -305,8 +305,6 @@ Public Class frmMain
         Dim strhostname As String
         strhostname = Net.Dns.GetHostName()
 
-        strhostname = Net.Dns.GetHostName()
-
         Dim xaddresses As IPAddress() = Dns.GetHostEntry(strhostname).AddressList
 
         For Each ip As IPAddress In xaddresses
@@ -348,7 +346,7 @@ Public Class frmMain
                 xdomain.Dispose()
             Next
         Catch ex As Exception
-            MsgBox("Error While Reading Directories : " & ex.Message.ToString)
+            MsgBox("Error While Reading Directories : " & ex.Message)
         Finally
             xroot.Dispose()
             xroot = Nothing
