@@ -319,7 +319,7 @@ Public Class frmMain
     ''' This replaces the history rows with computer names from every WinNT domain, leaving the
     ''' second column empty.
     ''' </summary>
-    Public Sub FindingThreats()
+    Public Sub FindComputers()
         mfgMain.Rows.Clear()
 
         Dim xroot, xdomain, xcomputer As DirectoryEntry
